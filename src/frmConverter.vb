@@ -92,7 +92,7 @@ Public Class frmConverter
 
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
         Try
-            For Each lvi As ListViewItem In lvAudio.Items
+            For Each lvi As ListViewItem In lvAudio.Items.Cast(Of ListViewItem).ToList()
                 ' List.Contains compares ordinally, so the names in useAudio must match the file
                 ' name without extension exactly, including case.
                 If Not useAudio.Contains(lvi.SubItems(0).Text) Then
