@@ -52,7 +52,7 @@ typedef struct {
 uint32_t acmFormatSuggest(void *driver, const WAVEFORMATEX *source, WAVEFORMATEX *dest,
                           uint32_t destSize, uint32_t flags)
 {
-    if (source == NULL || dest == NULL || destSize < sizeof(WAVEFORMATEX) - sizeof(uint16_t))
+    if (source == NULL || dest == NULL || destSize < sizeof(WAVEFORMATEX))
         return MMSYSERR_ERROR;
     dest->wFormatTag = WAVE_FORMAT_PCM;
     dest->nChannels = source->nChannels;
@@ -60,8 +60,7 @@ uint32_t acmFormatSuggest(void *driver, const WAVEFORMATEX *source, WAVEFORMATEX
     dest->wBitsPerSample = 16;
     dest->nBlockAlign = (uint16_t)(dest->nChannels * 2);
     dest->nAvgBytesPerSec = dest->nSamplesPerSec * dest->nBlockAlign;
-    if (destSize >= sizeof(WAVEFORMATEX))
-        dest->cbSize = 0;
+    dest->cbSize = 0;
     return MMSYSERR_NOERROR;
 }
 
