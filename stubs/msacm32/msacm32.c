@@ -66,8 +66,7 @@ uint32_t acmFormatSuggest(void *driver, const WAVEFORMATEX *source, WAVEFORMATEX
 
 static int open_feed(ACMSTREAM *stream)
 {
-    if (stream->decoder != NULL)
-        mpg123_delete(stream->decoder);
+    mpg123_delete(stream->decoder);
     stream->decoder = mpg123_new(NULL, NULL);
     if (stream->decoder == NULL)
         return 0;
@@ -89,8 +88,7 @@ uint32_t acmStreamOpen(void **handle, void *driver, const WAVEFORMATEX *source,
     stream->source = *source;
     stream->dest = *dest;
     if (!open_feed(stream)) {
-        if (stream->decoder != NULL)
-            mpg123_delete(stream->decoder);
+        mpg123_delete(stream->decoder);
         free(stream);
         return MMSYSERR_ERROR;
     }
