@@ -113,12 +113,14 @@ Public Class frmConverter
         ' length of 0.
         Select Case Path.GetExtension(file)
             Case ".wav"
-                Dim reader As WaveStream = New WaveFileReader(file)
-                totalms = reader.TotalTime.TotalMilliseconds
+                Using reader As WaveStream = New WaveFileReader(file)
+                    totalms = reader.TotalTime.TotalMilliseconds
+                End Using
             ' BIN files are read as MP3 data, both here and when converting.
             Case ".mp3", ".bin"
-                Dim reader As WaveStream = New Mp3FileReader(file)
-                totalms = reader.TotalTime.TotalMilliseconds
+                Using reader As WaveStream = New Mp3FileReader(file)
+                    totalms = reader.TotalTime.TotalMilliseconds
+                End Using
         End Select
         Return totalms
     End Function
@@ -152,7 +154,7 @@ Public Class frmConverter
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
-        MsgBox(String.Format("Voice Navigation Tool{0}Version {1}{0}{2}", Environment.NewLine, My.Application.Info.Version, My.Application.Info.Copyright), MsgBoxStyle.OkCancel, "About Voice Navigation Tool")
+        MsgBox(String.Format("Voice Navigation Tool{0}Version {1}{0}{2}", Environment.NewLine, My.Application.Info.Version, My.Application.Info.Copyright), MsgBoxStyle.Information, "About Voice Navigation Tool")
     End Sub
 
     Private Sub VisitSymeLixOfficialWebsiteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VisitSymeLixOfficialWebsiteToolStripMenuItem.Click
@@ -205,10 +207,8 @@ Public Class frmConverter
                         Case "Binary file (BIN)", "MPEG 1 Audio, Layer 3 (MP3)"
                             Mp3ToWav(TagPath, SaveFile)
                         Case "WAVE file (WAV)"
-                            ' File.Copy does not overwrite, so an existing target throws, which
-                            ' stops the remaining items and skips the INI and the completion
-                            ' message.
-                            IO.File.Copy(TagPath, SaveFile)
+                            ' An existing target is overwritten, as the MP3 and BIN conversion does.
+                            IO.File.Copy(TagPath, SaveFile, True)
                     End Select
                 Next
                 ' The INI is named after the chosen folder, so C:\Voice\Set1 gets

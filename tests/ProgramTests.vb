@@ -162,8 +162,11 @@ Public Class ProgramTests
                        ' copied, but has its line in the INI.
                        Assert.Equal({"Set1.ini", "one.wav", "short.wav"}, Directory.GetFiles(target).Select(AddressOf Path.GetFileName).OrderBy(Function(name) name, StringComparer.Ordinal))
                        Assert.Equal({"[AUDIO]", "one=1500", "short=593", "LOUD=500"}, File.ReadAllLines(Path.Combine(target, "Set1.ini")))
-                       ' A target that exists already stops the conversion with the error.
-                       Assert.Equal("Error", Save(form, form.ConvertGenerateConfigFileToolStripMenuItem, target))
+                       ' Converting again into the same folder overwrites the earlier output and goes on
+                       ' to the rows after it.
+                       File.Delete(Path.Combine(target, "short.wav"))
+                       Assert.Equal("Voice Nav Tool", Save(form, form.ConvertGenerateConfigFileToolStripMenuItem, target))
+                       Assert.True(File.Exists(Path.Combine(target, "short.wav")))
                    End Sub)
     End Sub
 
