@@ -20,8 +20,7 @@ Public Class frmConverter
         Try
             If OpenFileDialog.ShowDialog() = DialogResult.OK Then
                 For Each file In OpenFileDialog.FileNames
-                    Dim lvi As New ListViewItem
-                    lvi = lvAudio.Items.Add(IO.Path.GetFileNameWithoutExtension(file))
+                    Dim lvi As ListViewItem = lvAudio.Items.Add(IO.Path.GetFileNameWithoutExtension(file))
                     lvi.SubItems.Add(IO.File.GetLastWriteTime(file))
                     Dim FileType As String = GetFileType(Path.GetExtension(file))
                     lvi.SubItems.Add(FileType)
