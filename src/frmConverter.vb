@@ -195,7 +195,6 @@ Public Class frmConverter
                     Dim AudioName As String = lvi.SubItems(0).Text
                     ' These strings must stay identical to the ones GetFileType returns.
                     Dim AudioType As String = lvi.SubItems(2).Text
-                    Dim AudioLength As String = lvi.SubItems(3).Text
                     Dim TagPath As String = lvi.Tag
                     ' The output name is the list name plus .wav, so two sources with the same
                     ' base name map to one target.
